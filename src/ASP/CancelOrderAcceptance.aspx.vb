@@ -12,6 +12,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class radiology_cancelorderacceptance_aspx
         Inherits Global.Radiology_CancelOrderAcceptance
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' These shared fields hold one set of values for the whole AppDomain. Every request for

@@ -1,0 +1,36 @@
+Imports System.Configuration
+Imports MySqlConnector
+
+Namespace Cylaza.Sysatro.CAS.Core
+
+    ''' <summary>
+    ''' The database of the business classes: the connection string "CAS" of the site's
+    ''' configuration, and queries that take their values as parameters.
+    ''' </summary>
+    Friend Module DataAccess
+
+        Friend Function OpenConnection() As MySqlConnection
+            Dim connection As New MySqlConnection(ConfigurationManager.ConnectionStrings("CAS").ConnectionString)
+            connection.Open()
+            Return connection
+        End Function
+
+        ''' <summary>
+        ''' Runs a query and returns its rows. The values come in pairs: a parameter's name, then its value.
+        ''' </summary>
+        Friend Function GetDataTable(ByVal sql As String, ByVal ParamArray nameValuePairs() As Object) As DataTable
+            Dim table As New DataTable
+            Using connection As MySqlConnection = OpenConnection(), command As New MySqlCommand(sql, connection)
+                For index As Integer = 0 To nameValuePairs.Length - 1 Step 2
+                    command.Parameters.AddWithValue(CStr(nameValuePairs(index)), nameValuePairs(index + 1))
+                Next
+                Using adapter As New MySqlDataAdapter(command)
+                    adapter.Fill(table)
+                End Using
+            End Using
+            Return table
+        End Function
+
+    End Module
+
+End Namespace
