@@ -63,11 +63,11 @@ Public Class Radiology_CancelOrderAcceptance
                     Exit Sub
                 End If
 
-            Case "O"
+            Case "0"
                 divDate.Style.Add("display", "none")
                 txtSearchType.Style.Remove("display")
 
-                cmbSearchType.Value = "O"
+                cmbSearchType.Value = "0"
                 lblSearchType.InnerText = "Order#"
                 If txtSearchType.Value.Trim.Length = 0 Then
                     _genFun.RunScript(Me.Page, "ShowError('Warning','Please Type Order Number')")

@@ -50,4 +50,93 @@ Public Class ScreenTests
         Assert.Contains("id=""btSave""", browser.Page)
         Assert.Empty(browser.Rows)
     End Sub
+
+    <Fact>
+    Public Sub SearchByBill_FindsTheBillOfThisOutletOnly()
+        ResetOutlet("T2")
+        ResetOutlet("T2X")
+        AddOrder("T2", "920001", Today, "920101", "92001")
+        AddOrder("T2", "920002", Today, "920101", "92002")
+        AddOrder("T2X", "920003", Today, "920101", "92003")
+        Dim browser As Browser = Open("T2")
+
+        Dim rows As List(Of String()) = Search(browser, "B", "920001")
+        Assert.Equal({"1", "92001", "920001", Today.ToString("dd/MM/yyyy"), "920101", "Patient 920101", "X-Ray Chest"}, rows.Single.Take(7).ToArray)
+        Assert.Empty(Search(browser, "B", "920003"))
+    End Sub
+
+    <Fact>
+    Public Sub SearchByPatient_PadsTheNumberAndFindsThatPatientsOrders()
+        ResetOutlet("T3")
+        ResetOutlet("T3X")
+        AddOrder("T3", "930001", Today, "000931", "93001")
+        AddOrder("T3", "930002", Today.AddDays(-30), "000931", "93002")
+        AddOrder("T3", "930003", Today, "000932", "93003")
+        AddOrder("T3X", "930004", Today, "000931", "93004")
+        Dim browser As Browser = Open("T3")
+
+        Assert.Equal({"930001", "930002"}, Bills(Search(browser, "P", "931")))
+        Assert.Contains("value=""000931""", browser.Page)
+    End Sub
+
+    <Fact>
+    Public Sub SearchByOrder_WarnsWhenEmpty_AndFindsTheOrder()
+        ResetOutlet("T4")
+        AddOrder("T4", "940001", Today, "000941", "94001")
+        AddOrder("T4", "940002", Today, "000941", "94002")
+        Dim browser As Browser = Open("T4")
+
+        Assert.Empty(Search(browser, "0", ""))
+        Assert.Equal({"Warning: Please Type Order Number"}, browser.Messages)
+        Assert.Equal({"940002"}, Bills(Search(browser, "0", "94002")))
+        Assert.Contains(">Order#<", browser.Page.Substring(browser.Page.IndexOf("id=""lblSearchType""")))
+    End Sub
+
+    <Fact>
+    Public Sub SearchByBillDate_IncludesBothEndDays()
+        ResetOutlet("T5")
+        AddOrder("T5", "950001", New Date(2026, 3, 9, 23, 59, 0), "000951", "95001")
+        AddOrder("T5", "950002", New Date(2026, 3, 10, 0, 0, 0), "000951", "95002")
+        AddOrder("T5", "950003", New Date(2026, 3, 12, 23, 59, 0), "000951", "95003")
+        AddOrder("T5", "950004", New Date(2026, 3, 13, 0, 0, 0), "000951", "95004")
+        Dim browser As Browser = Open("T5")
+
+        Assert.Equal({"950002", "950003"}, Bills(Search(browser, "D", "", "10/03/2026", "12/03/2026")))
+        Assert.Equal({"950002"}, Bills(Search(browser, "D", "", "10/03/2026", "10/03/2026")))
+    End Sub
+
+    <Fact>
+    Public Sub Search_WarnsOfAnEmptyNumberOrABadDateRange()
+        ResetOutlet("T6")
+        Dim browser As Browser = Open("T6")
+        Dim cases = {({"B", "", "", ""}, "Warning: Please Type a Bill number"),
+                     ({"P", " ", "", ""}, "Warning: Please Type a Patient Number"),
+                     ({"D", "", "31/02/2026", "01/03/2026"}, "Warning: Invalid from date"),
+                     ({"D", "", "01/03/2026", "1/3/2026"}, "Warning: Invalid to date"),
+                     ({"D", "", "02/03/2026", "01/03/2026"}, "Warning: From date must be less than to date")}
+        For Each item In cases
+            Search(browser, item.Item1(0), item.Item1(1), item.Item1(2), item.Item1(3))
+            Assert.Equal({item.Item2}, browser.Messages)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SearchResults_MarkMandatoryFields_AndHideTheOrderColumnWhenTheParameterSaysN()
+        ResetOutlet("T7", queryBackDays:=0, orderColumn:="N")
+        AddOrder("T7", "970001", Today, "000971", "97001")
+        SetMandatory("SRC_ERRORTYPE", "SRC_REASON")
+        Try
+            Dim browser As Browser = Open("T7")
+            Search(browser, "B", "970001")
+            Assert.Matches("<select name=""rptCancel\$ctl01\$cmbErrType""[^>]*class=""Mandatory""", browser.Page)
+            Assert.Matches("<input name=""rptCancel\$ctl01\$txtReason""[^>]*class=""Mandatory""", browser.Page)
+            Assert.Contains("<option value=""TE1"">Wrong test</option>", browser.Page)
+            Assert.Contains("$('.OrdrActnce').css('display','none');", browser.Page)
+        Finally
+            SetMandatory()
+        End Try
+        Dim plain As Browser = Open("T7")
+        Search(plain, "B", "970001")
+        Assert.DoesNotContain("Mandatory", plain.Page)
+    End Sub
 End Class
