@@ -139,4 +139,54 @@ Public Class ScreenTests
         Search(plain, "B", "970001")
         Assert.DoesNotContain("Mandatory", plain.Page)
     End Sub
+
+    <Fact>
+    Public Sub Save_CancelsTheTickedAcceptance_AndLogsIt()
+        ResetOutlet("T8")
+        AddOrder("T8", "980001", New Date(2026, 5, 6, 14, 30, 15), "000981", "98001")
+        AddOrder("T8", "980002", New Date(2026, 5, 6, 9, 0, 0), "000981", "98002", checkedDate:=New Date(2026, 5, 7, 8, 0, 0))
+        Dim browser As Browser = Open("T8")
+        Assert.Equal(2, Search(browser, "P", "981").Count)
+
+        browser.PostBack("btSave", Fields("rptCancel$ctl01$chkSelect", "on", "rptCancel$ctl01$cmbErrType", "TE1", "rptCancel$ctl01$txtReason", "Duplicate order"))
+        Assert.Equal({"Info: Result Cancelled Successfully"}, browser.Messages)
+        Assert.Equal({"980002"}, Bills(browser.Rows))
+
+        Dim log As DataRow = Query("SELECT * FROM RAD_SCAN_CANCEL WHERE BM_NO = '980001'").Rows.Cast(Of DataRow).Single
+        Assert.Equal({"TE1", "Wrong test", "Duplicate order", "1", "1", "TXR", "X-Ray Chest", "000981", "ENT", "", "TH", "TUSER"},
+                     {log("SRC_ERRORTYPE"), log("SRC_ERRORDESC"), log("SRC_REASON"), log("BMC_SLNO"), log("BMC_CNT"), log("PD_CODE"), log("PDC_DESC"), log("PT_NO"), log("SCAN_ENTUSCODE"), log("SCAN_CHECKUSCODE"), log("HO_CODE"), log("SRC_USCODE")})
+        Assert.Equal(New Date(2026, 5, 6, 14, 30, 15), log("BMD_DATE"))
+        Assert.Equal(New Date(2026, 1, 2, 15, 4, 5), log("SCAN_ENTDATE"))
+        Assert.Equal(DBNull.Value, log("SCAN_CHECKEDDATE"))
+        Assert.Empty(Query("SELECT * FROM RAD_SCAN WHERE BM_NO = '980001'").Rows)
+    End Sub
+
+    <Fact>
+    Public Sub Save_RefusesWithoutATickOrAMandatoryField_AndRollsBackAFailedSave()
+        ResetOutlet("T9")
+        AddOrder("T9", "990001", Today, "000991", "99001")
+        AddOrder("T9", "990002", Today, "000991", "99002")
+        Dim before As Integer = Query("SELECT * FROM RAD_SCAN_CANCEL").Rows.Count
+        SetMandatory("SRC_ERRORTYPE", "SRC_REASON")
+        Try
+            Dim browser As Browser = Open("T9")
+            Search(browser, "P", "991")
+            browser.PostBack("btSave", Fields())
+            Assert.Equal({"Warning: Please Select a Result"}, browser.Messages)
+            browser.PostBack("btSave", Fields("rptCancel$ctl01$chkSelect", "on", "rptCancel$ctl01$txtReason", "Wrong patient"))
+            Assert.Equal({"Warning: Error Type Cannot be empty"}, browser.Messages)
+            browser.PostBack("btSave", Fields("rptCancel$ctl01$chkSelect", "on", "rptCancel$ctl01$cmbErrType", "TE1", "rptCancel$ctl01$txtReason", ""))
+            Assert.Equal({"Warning: Reason Cannot be empty"}, browser.Messages)
+
+            ' The second reason is longer than the log keeps: the database refuses it, and the
+            ' first row's cancellation is undone with it.
+            browser.PostBack("btSave", Fields("rptCancel$ctl01$chkSelect", "on", "rptCancel$ctl01$cmbErrType", "TE1", "rptCancel$ctl01$txtReason", "Wrong patient",
+                                              "rptCancel$ctl02$chkSelect", "on", "rptCancel$ctl02$cmbErrType", "TE1", "rptCancel$ctl02$txtReason", New String("x"c, 60)))
+            Assert.Equal({"Error: Result Not Cancelled"}, browser.Messages)
+        Finally
+            SetMandatory()
+        End Try
+        Assert.Equal(before, Query("SELECT * FROM RAD_SCAN_CANCEL").Rows.Count)
+        Assert.Equal(2, Query("SELECT * FROM RAD_SCAN WHERE BM_NO IN ('990001', '990002')").Rows.Count)
+    End Sub
 End Class
