@@ -56,37 +56,17 @@ Namespace Cylaza.Sysatro.CAS.Core
             Using connection As MySqlConnection = OpenConnection(), transaction As MySqlTransaction = connection.BeginTransaction()
                 Try
                     For Each item As RadiologyResultCancelDTO In cancellations
-                        Using insert As New MySqlCommand("INSERT INTO RAD_SCAN_CANCEL (SCAN_NO, BM_NO, BMC_SLNO, BMC_CNT, PD_CODE, PDC_DESC, PT_NO, BMD_DATE," &
+                        Execute("INSERT INTO RAD_SCAN_CANCEL (SCAN_NO, BM_NO, BMC_SLNO, BMC_CNT, PD_CODE, PDC_DESC, PT_NO, BMD_DATE," &
                             " SCAN_ENTDATE, SCAN_ENTUSCODE, SCAN_CHECKEDDATE, SCAN_CHECKUSCODE, SRC_ERRORTYPE, SRC_ERRORDESC, SRC_REASON, SRC_MODULE," &
                             " SRC_OSUSER, SRC_MACHINE, HO_CODE, SRC_USCODE, SRC_CANCELDATE) VALUES (@ScanNo, @BmNo, @BmcSlno, @BmcCnt, @PdCode, @TestName," &
                             " @PatNo, @BmDDate, @EntDate, @EntUsCode, @ChkDate, @ChkUsCode, @ErrCode, @ErrRemarks, @ErrReason, @ModuleName, @OsUser," &
-                            " @MachineName, @HoCode, @UserCode, NOW())", connection, transaction)
-                            insert.Parameters.AddWithValue("@ScanNo", item.ScanNo)
-                            insert.Parameters.AddWithValue("@BmNo", item.Bmno)
-                            insert.Parameters.AddWithValue("@BmcSlno", item.BmcSlno)
-                            insert.Parameters.AddWithValue("@BmcCnt", item.BmcCnt)
-                            insert.Parameters.AddWithValue("@PdCode", item.PdCode)
-                            insert.Parameters.AddWithValue("@TestName", item.TestName)
-                            insert.Parameters.AddWithValue("@PatNo", item.PatNo)
-                            insert.Parameters.AddWithValue("@BmDDate", DateOrNull(item.BmDDate))
-                            insert.Parameters.AddWithValue("@EntDate", DateOrNull(item.EntDate))
-                            insert.Parameters.AddWithValue("@EntUsCode", item.EntUsCode)
-                            insert.Parameters.AddWithValue("@ChkDate", DateOrNull(item.ChkDate))
-                            insert.Parameters.AddWithValue("@ChkUsCode", item.ChkUsCode)
-                            insert.Parameters.AddWithValue("@ErrCode", item.ErrCode)
-                            insert.Parameters.AddWithValue("@ErrRemarks", item.ErrRemarks)
-                            insert.Parameters.AddWithValue("@ErrReason", item.ErrReason)
-                            insert.Parameters.AddWithValue("@ModuleName", item.ModuleName)
-                            insert.Parameters.AddWithValue("@OsUser", item.OsUser)
-                            insert.Parameters.AddWithValue("@MachineName", item.MachineName)
-                            insert.Parameters.AddWithValue("@HoCode", item.MultiHospitalCode)
-                            insert.Parameters.AddWithValue("@UserCode", item.UserCode)
-                            insert.ExecuteNonQuery()
-                        End Using
-                        Using delete As New MySqlCommand("DELETE FROM RAD_SCAN WHERE SCAN_NO = @ScanNo", connection, transaction)
-                            delete.Parameters.AddWithValue("@ScanNo", item.ScanNo)
-                            delete.ExecuteNonQuery()
-                        End Using
+                            " @MachineName, @HoCode, @UserCode, NOW())", transaction,
+                            "@ScanNo", item.ScanNo, "@BmNo", item.Bmno, "@BmcSlno", item.BmcSlno, "@BmcCnt", item.BmcCnt, "@PdCode", item.PdCode,
+                            "@TestName", item.TestName, "@PatNo", item.PatNo, "@BmDDate", DateOrNull(item.BmDDate), "@EntDate", DateOrNull(item.EntDate),
+                            "@EntUsCode", item.EntUsCode, "@ChkDate", DateOrNull(item.ChkDate), "@ChkUsCode", item.ChkUsCode, "@ErrCode", item.ErrCode,
+                            "@ErrRemarks", item.ErrRemarks, "@ErrReason", item.ErrReason, "@ModuleName", item.ModuleName, "@OsUser", item.OsUser,
+                            "@MachineName", item.MachineName, "@HoCode", item.MultiHospitalCode, "@UserCode", item.UserCode)
+                        Execute("DELETE FROM RAD_SCAN WHERE SCAN_NO = @ScanNo", transaction, "@ScanNo", item.ScanNo)
                     Next
                     transaction.Commit()
                     Return True
