@@ -155,7 +155,7 @@ Public Class Radiology_CancelOrderAcceptance
                 Dim response As Object
                 Dim rptItem As HtmlControls.HtmlInputCheckBox
                 Dim strModuleName As String
-                Dim file As String = System.Environment.GetCommandLineArgs()(0)
+                Dim file As String = Request.Path
                 strModuleName = IO.Path.GetFileName(file)
 
                 Dim _mdTbl As DataTable = DirectCast(ViewState("Madatory"), DataTable)
@@ -221,6 +221,7 @@ Public Class Radiology_CancelOrderAcceptance
                 End If
             End If
         Catch ex As Exception
+            _genFun.RunScript(Me.Page, "ShowError('Error','Result Not Cancelled')")
             _genFun.AddToLogFile("Method Name : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception Name: " & ex.Message & " Exception Path : " & Request.RawUrl & " Exception Source : " & ex.Source)
         End Try
     End Sub
