@@ -14,8 +14,8 @@ Public Class Radiology_CancelOrderAcceptance
             Dim _radBLL As New RadiologyBLL
             Dim _rPDTO As RadiologyParameterDTO
             _rPDTO = _radBLL.GetRadiologyParaMeterSettings(Session("HoCode"), Session("OutletCode"))
-            txtFromDate.Value = New GenFunction().GetDateString(DateTime.Now.AddDays(-_rPDTO.QueryBackDays), "dd/MM/yyyy")
-            txtToDate.Value = New GenFunction().GetDateString(DateTime.Now, "dd/MM/yyyy")
+            txtFromDate.Value = _genFun.GetDateString(DateTime.Now.AddDays(-_rPDTO.QueryBackDays), "dd/MM/yyyy")
+            txtToDate.Value = _genFun.GetDateString(DateTime.Now, "dd/MM/yyyy")
             LoadMandatoryFields()
         Else
             _genFun.RunScript(Page, "FromDatePicker();ToDatePicker();")
@@ -25,12 +25,7 @@ Public Class Radiology_CancelOrderAcceptance
     Protected Sub btnrefresh_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnrefresh.ServerClick
         Dim _FromDateFormatted As DateTime
         Dim _ToDateFormatted As DateTime
-        Dim _use As New DataTable
-        Dim _stn As New DataTable
-        Dim _sub As New DataTable
         Dim _dt As DataTable
-        Dim _NewFromDate As New DateTime
-        Dim _NewToDate As New DateTime
         Dim _rPDTO As RadiologyParameterDTO
 
         Select Case hidSearchType.Value
@@ -103,7 +98,6 @@ Public Class Radiology_CancelOrderAcceptance
             rptCancel.DataSource = _dt
             rptCancel.DataBind()
 
-            _rPDTO = New RadiologyParameterDTO
             _rPDTO = New RadiologyBLL().GetRadiologyParaMeterSettings(Session("HoCode"), Session("OutletCode"))
             If _rPDTO.orderAcceptenceRequResultEntry = "N" Then
                 _genFun.RunScript(Me, "$('.OrdrActnce').css('display','none');", True)
@@ -117,7 +111,7 @@ Public Class Radiology_CancelOrderAcceptance
         Dim dt As DataTable
         dt = _radBLL.GetErrorTypes
         If e.Item.ItemType = ListItemType.Item Or e.Item.ItemType = ListItemType.AlternatingItem Then
-            Dim cmbNature As New HtmlControls.HtmlSelect
+            Dim cmbNature As HtmlControls.HtmlSelect
             cmbNature = CType(e.Item.FindControl("cmbErrType"), System.Web.UI.HtmlControls.HtmlSelect)
             If Not IsNothing(dt) Then
                 cmbNature.DataSource = dt
@@ -155,8 +149,7 @@ Public Class Radiology_CancelOrderAcceptance
                 Dim response As Object
                 Dim rptItem As HtmlControls.HtmlInputCheckBox
                 Dim strModuleName As String
-                Dim file As String = Request.Path
-                strModuleName = IO.Path.GetFileName(file)
+                strModuleName = IO.Path.GetFileName(Request.Path)
 
                 Dim _mdTbl As DataTable = DirectCast(ViewState("Madatory"), DataTable)
 
@@ -202,13 +195,12 @@ Public Class Radiology_CancelOrderAcceptance
                         _genFun.ConvertToDate(CType(rptCancel.Items(index).FindControl("hidEntDate"), System.Web.UI.HtmlControls.HtmlInputHidden).Value, _radDto.EntDate, "dd/MM/yyyy hh:mm:ss tt")
                         _genFun.ConvertToDate(CType(rptCancel.Items(index).FindControl("hidVerifyDate"), System.Web.UI.HtmlControls.HtmlInputHidden).Value, _radDto.ChkDate, "dd/MM/yyyy hh:mm:ss tt")
                         _genFun.ConvertToDate(CType(rptCancel.Items(index).FindControl("hidBmdDate"), System.Web.UI.HtmlControls.HtmlInputHidden).Value, _radDto.BmDDate, "dd/MM/yyyy hh:mm:ss tt")
-                        CType(_radDto, DTO).MultiHospitalCode = Session("HoCode")
-                        CType(_radDto, DTO).UserCode = Session("UserCode")
+                        _radDto.MultiHospitalCode = Session("HoCode")
+                        _radDto.UserCode = Session("UserCode")
                         _radList.Add(_radDto)
                     End If
 
                 Next index
-                response = New Object
                 response = New RadiologyBLL().SaveCancelOrderAcceptance(_radList)
 
                 If TypeOf response Is Boolean Then
@@ -256,7 +248,6 @@ Public Class Radiology_CancelOrderAcceptance
             End If
 
         Catch ex As Exception
-            Dim _genFun As New GenFunction
             _genFun.RunScript(Me, "ShowError('Error','Failed to load mandatory fields !')", True)
             _genFun.AddToLogFile("Method Name : " & System.Reflection.MethodBase.GetCurrentMethod().Name & ", Exception Name: " & ex.Message & " Exception Source : " & ex.Source)
         End Try
