@@ -147,16 +147,16 @@ Public Class Radiology_CancelOrderAcceptance
                 Dim _radDto As RadiologyResultCancelDTO
                 Dim _radList As New List(Of RadiologyResultCancelDTO)
                 Dim response As Object
-                Dim rptItem As HtmlControls.HtmlInputCheckBox
+                Dim chkSelect As HtmlControls.HtmlInputCheckBox
                 Dim strModuleName As String
                 strModuleName = IO.Path.GetFileName(Request.Path)
 
                 Dim _mdTbl As DataTable = DirectCast(ViewState("Madatory"), DataTable)
 
                 For index As Integer = 0 To rptCancel.Items.Count - 1
-                    rptItem = CType(rptCancel.Items(index).FindControl("chkSelect"), System.Web.UI.HtmlControls.HtmlInputCheckBox)
+                    chkSelect = CType(rptCancel.Items(index).FindControl("chkSelect"), System.Web.UI.HtmlControls.HtmlInputCheckBox)
 
-                    If rptItem.Checked = True Then
+                    If chkSelect.Checked = True Then
 
                         If Not IsNothing(_mdTbl) Then
                             If _mdTbl.Select("[MDC_SCREEN]='Result Cancellation' AND [MDC_FIELD]='SRC_ERRORTYPE'").Count > 0 Then
@@ -236,10 +236,10 @@ Public Class Radiology_CancelOrderAcceptance
     End Function
 
     Private Sub LoadMandatoryFields()
-        Dim _stgDTO As SettingsBLL
+        Dim _stgBLL As SettingsBLL
         Try
-            _stgDTO = New SettingsBLL
-            Dim dt As DataTable = _stgDTO.GetMandatoryFieldsForModule("RD")
+            _stgBLL = New SettingsBLL
+            Dim dt As DataTable = _stgBLL.GetMandatoryFieldsForModule("RD")
 
             If dt.Rows.Count > 0 Then
                 ViewState("Madatory") = dt
